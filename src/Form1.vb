@@ -176,6 +176,7 @@ Public Class Form1
         Argument.EnableCPU = RadioButton1.Checked
         If RadioButton1.Checked = True Then
             ThreadsCPU.Enabled = True
+            StartButton.Enabled = True
         End If
     End Sub
     ''' <summary>
@@ -204,11 +205,13 @@ Public Class Form1
     ''' </summary>
     Private Sub MinerHandler()
         If MiningStarted = True Then
+            ' Cleared before the kill, so the Exited handler, which can run on another thread
+            ' before this stop ends, ignores it. A restart calls this twice in a row.
+            MiningStarted = False
             StopMiner()
             StopWatch.Stop()
             StartButton.BackColor = Color.LimeGreen
             StartButton.Text = "Start Mining"
-            MiningStarted = False
             WalletBalanceTimer.Stop()
             Me.TenSecondTimer.Enabled = False
             EnableSettings()
@@ -492,10 +495,10 @@ Public Class Form1
             End Try
 
             Dim cont = Me.Controls("Panel2")
-            If Num > 5 Then
+            If Num > 6 Then
                 ' With this cap, the loop below enables Device0 up to Device(Num-1), so at most
-                ' Device0 to Device4.
-                Num = 5
+                ' Device0 to Device5.
+                Num = 6
             End If
             For i = 0 To 5
                 cont.Controls("Device" & i.ToString).Enabled = False
@@ -550,8 +553,8 @@ Public Class Form1
                 Dim c As CheckBox = TryCast(cont.Controls("Device" & i.ToString), CheckBox)
                 c.Checked = False
             Next
-            If Num > 5 Then
-                Num = 5
+            If Num > 6 Then
+                Num = 6
             End If
             If Num > 0 Then
                 For i = 1 To Num
@@ -719,7 +722,13 @@ Public Class Form1
         Me.Visible = Not Me.Visible
     End Sub
 
+    Private Sub ShowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowToolStripMenuItem.Click
+        Me.Visible = True
+    End Sub
+
     Private Sub ExitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExitToolStripMenuItem.Click
+        ' Cleared first, as a stop from MinerHandler does, so the Exited handler ignores this exit.
+        MiningStarted = False
         StopMiner()
         ' Set before Close so FormClosing lets the form close.
         Shutdown = True
