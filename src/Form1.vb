@@ -376,6 +376,9 @@ Public Class Form1
     Private Sub Form1_Close(sender As Object, e As EventArgs) Handles MyBase.FormClosed
         'Make sure to shut down the miner prior to closing the GUI.
         StopMiner()
+        ' Mono's NotifyIcon does not join the components container, so it is disposed here;
+        ' otherwise its finalizer removes the tray icon after the display is gone.
+        NotifyIcon1.Dispose()
     End Sub
 
     Private Sub Device0_CheckedChanged(sender As Object, e As EventArgs) Handles Device0.CheckedChanged
