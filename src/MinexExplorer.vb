@@ -16,7 +16,7 @@ Public Class MinexExplorer
                 balance = CDbl(answer("balance"))
             End Using
         Catch ex As Exception
-            balance = 0
+            'Unreachable explorer or unknown address: the balance stays 0.
         End Try
         Return balance.ToString("0.000", Globalization.CultureInfo.InvariantCulture)
     End Function

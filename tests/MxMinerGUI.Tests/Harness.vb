@@ -9,8 +9,8 @@ Imports System.Reflection
 ''' </summary>
 Public Class StandIns
     Implements IDisposable
-    Public Shared ReadOnly RegistryFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "mxminer-tests-registry")
-    Public Shared ReadOnly RunKeyFolder As String = IO.Path.Combine(RegistryFolder, "LocalMachine/software/microsoft/windows/currentversion/run")
+    Private Shared ReadOnly RegistryFolder As String = IO.Path.Combine(IO.Path.GetTempPath(), "mxminer-tests-registry")
+    Private Shared ReadOnly RunKeyFolder As String = IO.Path.Combine(RegistryFolder, "LocalMachine/software/microsoft/windows/currentversion/run")
     Private WebServer As Process
 
     Public Sub New()
@@ -76,8 +76,8 @@ Friend Class FormDriver
     End Sub
 
     ''' <summary>Handles the form's messages for a while, or until the condition holds.</summary>
-    Public Sub Pump(Optional until As Func(Of Boolean) = Nothing, Optional seconds As Double = 0.3)
-        Dim deadline = DateTime.Now.AddSeconds(If(until Is Nothing, seconds, 20))
+    Public Sub Pump(Optional until As Func(Of Boolean) = Nothing)
+        Dim deadline = DateTime.Now.AddSeconds(If(until Is Nothing, 0.3, 20))
         Do While DateTime.Now < deadline
             Application.DoEvents()
             If until IsNot Nothing AndAlso until() Then Return
