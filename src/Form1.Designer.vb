@@ -90,6 +90,7 @@ Partial Class Form1
         '
         'StatusStrip1
         '
+        Me.StatusStrip1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HashBox, Me.ShareBox, Me.DailyPayout, Me.WalletBalance})
         Me.StatusStrip1.Location = New System.Drawing.Point(0, 149)
         Me.StatusStrip1.Name = "StatusStrip1"
