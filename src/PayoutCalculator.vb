@@ -14,7 +14,8 @@ Public Class PayoutCalculator
     End Sub
 
     ''' <summary>
-    ''' Reads the network's figures from the pool. When the pool can't be reached, they stay zero.
+    ''' Reads the network's figures from the pool. When the pool can't be reached, the network's
+    ''' speed is set to zero, and the estimate is 0.00.
     ''' </summary>
     Public Sub UpdateNetworkHashrate()
         Try
