@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports Microsoft.Win32
-
 <Collection("Form1")>
 Public Class MenuTests
     Private Const RunKey = "SOFTWARE\Microsoft\Windows\CurrentVersion\Run"
