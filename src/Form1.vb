@@ -318,12 +318,14 @@ Public Class Form1
             ThreadsCPU.Items.Add(i.ToString)
         Next
         ' When the Run entry for this product exists, the window is kept hidden once shown.
-        If Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run").GetValue(System.Windows.Forms.Application.ProductName) Is Nothing Then
+        Dim RunKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run")
+        If RunKey.GetValue(System.Windows.Forms.Application.ProductName) Is Nothing Then
             StartWithWindowsToolStripMenuItem.Checked = False
         Else
             StartWithWindowsToolStripMenuItem.Checked = True
             allowshowdisplay = False
         End If
+        RunKey.Close()
         AutostartMiningToolStripMenuItem.Checked = My.Settings.AutoMine
         RestartMinerOn0SolToolStripMenuItem.Checked = My.Settings.RecoverCrash
         ' Must exist before the defaults below are applied, since checking or clearing the device
@@ -443,6 +445,7 @@ Public Class Form1
             ' Only an exit while MiningStarted is still True is reported. A stop from MinerHandler
             ' clears the flag on the UI thread before this queued call runs.
             If MiningStarted = True Then
+                Me.TenSecondTimer.Enabled = False
                 Me.Visible = True
                 MessageBox.Show("Miner exited unexpectedly. Please check the console")
                 MiningStarted = False
@@ -539,7 +542,7 @@ Public Class Form1
 
             ' "PlatformNum:" is 12 characters, so +13 also skips one separator. Two characters are
             ' taken and trimmed, so both "0" and "12" come through.
-            Argument.OpenCLPlatformID = CStr(Proc.Substring(Proc.LastIndexOf("PlatformNum:") + 13, 2)).Trim
+            If Proc.Contains("PlatformNum:") Then Argument.OpenCLPlatformID = CStr(Proc.Substring(Proc.LastIndexOf("PlatformNum:") + 13, 2)).Trim
 
             Num = -1
             Try
@@ -583,7 +586,7 @@ Public Class Form1
     Private Sub MinerProcess_OutputDataReceived(ByVal sender As Object, ByVal outLine As System.Diagnostics.DataReceivedEventArgs) Handles MinerProcess.OutputDataReceived
         If (Not String.IsNullOrEmpty(outLine.Data)) Then
             'Shares
-            Shares += FindWords(outLine.Data, "Accepted share")
+            Threading.Interlocked.Add(Shares, FindWords(outLine.Data, "Accepted share"))
 
             If outLine.Data.Contains("Speed") Then
                 ' The hashrate is the text after the first comma, trimmed. A line without a comma
@@ -602,7 +605,7 @@ Public Class Form1
     Private Sub MinerProcess_ErrorDataReceived(ByVal sender As Object, ByVal outLine As System.Diagnostics.DataReceivedEventArgs) Handles MinerProcess.ErrorDataReceived
         If (Not String.IsNullOrEmpty(outLine.Data)) Then
             'Shares
-            Shares += FindWords(outLine.Data, "Accepted share")
+            Threading.Interlocked.Add(Shares, FindWords(outLine.Data, "Accepted share"))
             If outLine.Data.Contains("Speed") Then
                 HashRate = outLine.Data.Substring(outLine.Data.IndexOf(",") + 1).Trim
                 updateHashRate()
@@ -707,14 +710,18 @@ Public Class Form1
     Private Sub StartWithWindows()
         If StartWithWindowsToolStripMenuItem.Checked = True Then
             Try
-                My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).DeleteValue(System.Windows.Forms.Application.ProductName)
+                Using RunKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
+                    RunKey.DeleteValue(System.Windows.Forms.Application.ProductName)
+                End Using
                 StartWithWindowsToolStripMenuItem.Checked = False
             Catch ex As Exception
                 MsgBox("Unable to perform action. Administrator rights required")
             End Try
         Else
             Try
-                My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True).SetValue(System.Windows.Forms.Application.ProductName, System.Windows.Forms.Application.ExecutablePath)
+                Using RunKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
+                    RunKey.SetValue(System.Windows.Forms.Application.ProductName, System.Windows.Forms.Application.ExecutablePath)
+                End Using
                 StartWithWindowsToolStripMenuItem.Checked = True
             Catch ex As Exception
                 MsgBox("Unable to perform action. Administrator rights required")
@@ -777,11 +784,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Runs every 10 s while mining. Six ticks in a row showing exactly "0 Sols/s" (about one
-    ''' minute) trigger a restart, and any other text resets the count.
+    ''' Runs every 10 s while mining. With Restart on Thread Crash checked, six ticks in a row
+    ''' showing exactly "0 Sols/s" (about one minute) trigger a restart, and any other text resets
+    ''' the count.
     ''' </summary>
     Private Sub TenSecondTimer_Tick(sender As Object, e As EventArgs) Handles TenSecondTimer.Tick
-        If HashBox.Text = "0 Sols/s" Then
+        If HashBox.Text = "0 Sols/s" And My.Settings.RecoverCrash Then
             ThreadTimeout = ThreadTimeout + 1
             If ThreadTimeout = 6 Then
                 ' Called twice on purpose: the first call stops the running miner, and the second

@@ -111,7 +111,7 @@ Public Class MiningTests
     End Sub
 
     <Fact>
-    Public Sub AMinuteAtZeroSolsRestartsTheMiner()
+    Public Sub AMinuteAtZeroSolsRestartsTheMinerWhenRestartOnThreadCrashIsChecked()
         Using driver As New FormDriver
             Dim form = driver.Form
             driver.EnterInputs()
@@ -122,6 +122,11 @@ Public Class MiningTests
             form.StartButton.PerformClick()
             driver.Pump(AddressOf driver.MinerRunning)
             Dim first = driver.Miner
+            For Each tick In Enumerable.Range(1, 4) ' about twelve ticks, with the option unchecked as by default
+                driver.Pump()
+            Next
+            Assert.Same(first, driver.Miner)
+            form.RestartMinerOn0SolToolStripMenuItem.PerformClick()
             driver.Pump(Function() driver.Miner IsNot first And driver.MinerRunning())
             driver.Pump(Function() first.HasExited)
             Assert.Equal("Stop", form.StartButton.Text)
