@@ -122,7 +122,7 @@ Public Class MiningTests
             form.StartButton.PerformClick()
             driver.Pump(AddressOf driver.MinerRunning)
             Dim first = driver.Miner
-            For Each tick In Enumerable.Range(1, 4) ' about twelve ticks, with the option unchecked as by default
+            For i = 1 To 4 ' about twelve ticks, with the option unchecked as by default
                 driver.Pump()
             Next
             Assert.Same(first, driver.Miner)
