@@ -30,7 +30,7 @@ Partial Class Form1
         Me.DailyPayout = New System.Windows.Forms.ToolStripStatusLabel()
         Me.WalletBalance = New System.Windows.Forms.ToolStripStatusLabel()
         Me.StartButton = New System.Windows.Forms.Button()
-        Me.RadioButton1 = New System.Windows.Forms.RadioButton()
+        Me.CPUEnabled = New System.Windows.Forms.RadioButton()
         Me.Address = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
@@ -46,7 +46,7 @@ Partial Class Form1
         Me.Port = New System.Windows.Forms.ComboBox()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.WorkerName = New System.Windows.Forms.TextBox()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.ConsoleButton = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.ThreadsGPU = New System.Windows.Forms.ComboBox()
@@ -70,7 +70,7 @@ Partial Class Form1
         Me.StartWithWindowsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AutostartMiningToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.SettingsButton = New System.Windows.Forms.Button()
         Me.BindingSource1 = New System.Windows.Forms.BindingSource(Me.components)
         Me.SettingsContextB = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.StartWithWindowsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -150,16 +150,16 @@ Partial Class Form1
         Me.StartButton.Text = "Start Mining"
         Me.StartButton.UseVisualStyleBackColor = False
         '
-        'RadioButton1
+        'CPUEnabled
         '
-        Me.RadioButton1.AutoSize = True
-        Me.RadioButton1.Location = New System.Drawing.Point(3, 3)
-        Me.RadioButton1.Name = "RadioButton1"
-        Me.RadioButton1.Size = New System.Drawing.Size(64, 17)
-        Me.RadioButton1.TabIndex = 5
-        Me.RadioButton1.TabStop = True
-        Me.RadioButton1.Text = "Enabled"
-        Me.RadioButton1.UseVisualStyleBackColor = True
+        Me.CPUEnabled.AutoSize = True
+        Me.CPUEnabled.Location = New System.Drawing.Point(3, 3)
+        Me.CPUEnabled.Name = "CPUEnabled"
+        Me.CPUEnabled.Size = New System.Drawing.Size(64, 17)
+        Me.CPUEnabled.TabIndex = 5
+        Me.CPUEnabled.TabStop = True
+        Me.CPUEnabled.Text = "Enabled"
+        Me.CPUEnabled.UseVisualStyleBackColor = True
         '
         'Address
         '
@@ -303,18 +303,18 @@ Partial Class Form1
         Me.WorkerName.Size = New System.Drawing.Size(238, 20)
         Me.WorkerName.TabIndex = 4
         '
-        'Button2
+        'ConsoleButton
         '
-        Me.Button2.Location = New System.Drawing.Point(352, 79)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(90, 23)
-        Me.Button2.TabIndex = 11
-        Me.Button2.Text = "Open Console"
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.ConsoleButton.Location = New System.Drawing.Point(352, 79)
+        Me.ConsoleButton.Name = "ConsoleButton"
+        Me.ConsoleButton.Size = New System.Drawing.Size(90, 23)
+        Me.ConsoleButton.TabIndex = 11
+        Me.ConsoleButton.Text = "Open Console"
+        Me.ConsoleButton.UseVisualStyleBackColor = True
         '
         'Panel1
         '
-        Me.Panel1.Controls.Add(Me.RadioButton1)
+        Me.Panel1.Controls.Add(Me.CPUEnabled)
         Me.Panel1.Controls.Add(Me.CPUDisabled)
         Me.Panel1.Location = New System.Drawing.Point(104, 80)
         Me.Panel1.Name = "Panel1"
@@ -521,20 +521,20 @@ Partial Class Form1
         Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(127, 22)
         Me.ExitToolStripMenuItem.Text = "Exit"
         '
-        'Button1
+        'SettingsButton
         '
-        Me.Button1.BackgroundImage = My.Resources.Resources.cogwheel
-        Me.Button1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
-        Me.Button1.Location = New System.Drawing.Point(8, 5)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(28, 28)
-        Me.Button1.TabIndex = 101
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.SettingsButton.BackgroundImage = My.Resources.Resources.cogwheel
+        Me.SettingsButton.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
+        Me.SettingsButton.Location = New System.Drawing.Point(8, 5)
+        Me.SettingsButton.Name = "SettingsButton"
+        Me.SettingsButton.Size = New System.Drawing.Size(28, 28)
+        Me.SettingsButton.TabIndex = 101
+        Me.SettingsButton.UseVisualStyleBackColor = True
         '
         'SettingsContextB
         '
         Me.SettingsContextB.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StartWithWindowsToolStripMenuItem1, Me.AutostartMiningToolStripMenuItem1, Me.ToolStripSeparator3, Me.RestartMinerOn0SolToolStripMenuItem, Me.ToolStripSeparator2, Me.AboutToolStripMenuItem})
-        Me.SettingsContextB.Name = "ContextMenuStrip1"
+        Me.SettingsContextB.Name = "SettingsContextB"
         Me.SettingsContextB.Size = New System.Drawing.Size(201, 104)
         '
         'StartWithWindowsToolStripMenuItem1
@@ -581,10 +581,10 @@ Partial Class Form1
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(450, 171)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.SettingsButton)
         Me.Controls.Add(Me.TimeLabel)
         Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.ConsoleButton)
         Me.Controls.Add(Me.WorkerName)
         Me.Controls.Add(Me.Label6)
         Me.Controls.Add(Me.Port)
@@ -620,7 +620,7 @@ Partial Class Form1
     End Sub
     Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents StartButton As System.Windows.Forms.Button
-    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents CPUEnabled As System.Windows.Forms.RadioButton
     Friend WithEvents Address As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
@@ -638,7 +638,7 @@ Partial Class Form1
     Friend WithEvents Port As System.Windows.Forms.ComboBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents WorkerName As System.Windows.Forms.TextBox
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents ConsoleButton As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents Device3 As System.Windows.Forms.CheckBox
@@ -665,7 +665,7 @@ Partial Class Form1
     Friend WithEvents StartWithWindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AutostartMiningToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents SettingsButton As System.Windows.Forms.Button
     Friend WithEvents SettingsContextB As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents StartWithWindowsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AutostartMiningToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem

@@ -104,7 +104,7 @@ Public Class Form1
         CUDA.Enabled = False
         GPUDisabled.Enabled = False
         CPUDisabled.Enabled = False
-        RadioButton1.Enabled = False
+        CPUEnabled.Enabled = False
         ThreadsCPU.Enabled = False
 
     End Sub
@@ -117,14 +117,14 @@ Public Class Form1
         CUDA.Enabled = True
         GPUDisabled.Enabled = True
         CPUDisabled.Enabled = True
-        RadioButton1.Enabled = True
+        CPUEnabled.Enabled = True
         ThreadsCPU.Enabled = True
     End Sub
     ''' <summary>
     ''' Reacts only when Disabled becomes checked. Enabling CPU is handled in
-    ''' RadioButton1_CheckedChanged.
+    ''' CPUEnabled_CheckedChanged.
     ''' </summary>
-    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs) Handles CPUDisabled.CheckedChanged
+    Private Sub CPUDisabled_CheckedChanged(sender As Object, e As EventArgs) Handles CPUDisabled.CheckedChanged
         'If cpu mining disabled make sure to disable thread settings.
         If CPUDisabled.Checked = True Then
             ThreadsCPU.Enabled = False
@@ -172,9 +172,9 @@ Public Class Form1
         PayoutCalc = New PayoutCalculator(LocationBox.SelectedItem)
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
-        Argument.EnableCPU = RadioButton1.Checked
-        If RadioButton1.Checked = True Then
+    Private Sub CPUEnabled_CheckedChanged(sender As Object, e As EventArgs) Handles CPUEnabled.CheckedChanged
+        Argument.EnableCPU = CPUEnabled.Checked
+        If CPUEnabled.Checked = True Then
             ThreadsCPU.Enabled = True
             StartButton.Enabled = True
         End If
@@ -332,7 +332,7 @@ Public Class Form1
         ' boxes writes into this list through their handlers.
         Argument.GPUThread = New List(Of Boolean)({False, False, False, False, False, False})
         'Initialize all vars
-        RadioButton1.Select()
+        CPUEnabled.Select()
         ' Defaults are set first so the change handlers run, then the saved values below overwrite
         ' them.
         LocationBox.SelectedIndex = 0
@@ -343,7 +343,7 @@ Public Class Form1
         Address.Text = My.Settings.address
         WorkerName.Text = My.Settings.workerName
         LocationBox.SelectedIndex = My.Settings.server
-        RadioButton1.Checked = My.Settings.cpuEnabled
+        CPUEnabled.Checked = My.Settings.cpuEnabled
         CPUDisabled.Checked = Not My.Settings.cpuEnabled
         ThreadsCPU.SelectedIndex = My.Settings.cpuSetting
         Port.SelectedIndex = My.Settings.port
@@ -682,7 +682,7 @@ Public Class Form1
         DailyPayout.Text = "Daily: ± " + PayoutCalc.UpdateDailyPayout() + "MNX"
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub ConsoleButton_Click(sender As Object, e As EventArgs) Handles ConsoleButton.Click
         ConsoleWindow.Show()
     End Sub
 
@@ -759,9 +759,9 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        Dim loc As New System.Drawing.Point(0, Button1.Height)
-        loc = Button1.PointToScreen(loc)
+    Private Sub SettingsButton_Click(sender As Object, e As EventArgs) Handles SettingsButton.Click
+        Dim loc As New System.Drawing.Point(0, SettingsButton.Height)
+        loc = SettingsButton.PointToScreen(loc)
         SettingsContextB.Show(loc)
     End Sub
 

@@ -78,7 +78,7 @@ Public Class MenuTests
     <Fact>
     Public Sub CogButtonOpensItsMenuWithAbout()
         Using driver As New FormDriver
-            driver.Form.Button1.PerformClick()
+            driver.Form.SettingsButton.PerformClick()
             Assert.True(driver.Form.SettingsContextB.Visible)
             driver.Form.AboutToolStripMenuItem.PerformClick()
             driver.Pump()

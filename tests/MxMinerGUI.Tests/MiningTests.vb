@@ -85,7 +85,7 @@ Public Class MiningTests
                 form.GPUDisabled.Checked = True
                 Assert.All(devices, Sub(d) Assert.False(d.Enabled Or d.Checked))
                 Assert.False(form.StartButton.Enabled)
-                form.RadioButton1.Checked = True
+                form.CPUEnabled.Checked = True
                 Assert.True(form.StartButton.Enabled)
             End Using
         Finally
@@ -153,7 +153,7 @@ Public Class MiningTests
             driver.EnterInputs()
             driver.StartMining()
             For Each opening In {1, 2}
-                driver.Form.Button2.PerformClick()
+                driver.Form.ConsoleButton.PerformClick()
                 Dim window = Application.OpenForms.OfType(Of MxMinerGUI.ConsoleWindow).Single()
                 Dim lines = Function() window.ConsoleBox.Lines.Where(Function(l) l.Length > 0).ToList()
                 Assert.StartsWith("Started with: -l eu -u XStandInAddress1.rig1", lines()(0))
