@@ -52,7 +52,7 @@ Public Class Form1
     Private Shares As Integer = 0
     Public Event Exited As EventHandler
 
-    Private oStartInfo As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo("mxminer.exe", "placeholder")
+    Private oStartInfo As System.Diagnostics.ProcessStartInfo
     Public Sub OpenMiner(ByVal f As String, Optional AsyncOutput As Boolean = False)
         'Create ProcessInfo to allow remote start of the miner.
         oStartInfo = New System.Diagnostics.ProcessStartInfo("mxminer.exe", f)
@@ -63,7 +63,6 @@ Public Class Form1
         oStartInfo.CreateNoWindow = True 'Do not create a window for the miner.
         ' Assigning to a WithEvents field moves the Exited and data handlers to the new process,
         ' so every start reports through the same handlers.
-        MinerProcess = Nothing
         MinerProcess = New Process()
         ' Without this, Exited is never raised and ResetMiner is not reached when the miner ends.
         MinerProcess.EnableRaisingEvents = True
@@ -154,7 +153,7 @@ Public Class Form1
     ''' <summary>
     ''' Index 1 maps to asia and index 2 to eu. Index 0 leaves Argument.Location unchanged.
     ''' </summary>
-    Private Sub Location_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LocationBox.SelectedIndexChanged, LocationBox.SelectedIndexChanged
+    Private Sub Location_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LocationBox.SelectedIndexChanged
         'Change miner location based on user selection
         If LocationBox.SelectedIndex = Me.EUROPE Then
             Argument.Location = "-l eu"
@@ -337,7 +336,7 @@ Public Class Form1
         ' them.
         LocationBox.SelectedIndex = 0
         Port.SelectedIndex = 0
-        ThreadsCPU.SelectedIndex = 0
+        ThreadsCPU.SelectedIndex = OPTIMIZECPU
         ThreadsGPU.SelectedIndex = 0
         GPUDisabled.Select()
         Address.Text = My.Settings.address
@@ -469,7 +468,7 @@ Public Class Form1
         If StartButton.InvokeRequired Then
             StartButton.Invoke(New MethodInvoker(AddressOf Me.updateHashRate))
         Else
-            HashBox.Text = "" & HashRate
+            HashBox.Text = HashRate
         End If
     End Sub
 
@@ -542,7 +541,7 @@ Public Class Form1
 
             ' "PlatformNum:" is 12 characters, so +13 also skips one separator. Two characters are
             ' taken and trimmed, so both "0" and "12" come through.
-            If Proc.Contains("PlatformNum:") Then Argument.OpenCLPlatformID = CStr(Proc.Substring(Proc.LastIndexOf("PlatformNum:") + 13, 2)).Trim
+            If Proc.Contains("PlatformNum:") Then Argument.OpenCLPlatformID = Proc.Substring(Proc.LastIndexOf("PlatformNum:") + 13, 2).Trim
 
             Num = -1
             Try
